@@ -119,10 +119,10 @@ Public Class Form1Tests
     Public Sub Download_SavesEachCheckedImageWithTheServedBytes()
         Dim served As String = NewFolder()
         Dim random As New Random()
+        Directory.CreateDirectory(Path.Combine(served, "image"))
         For Each name As String In {"photo1.jpg", "photo1-s.jpg", "a:b.png"}
             Dim bytes(999) As Byte
             random.NextBytes(bytes)
-            Directory.CreateDirectory(Path.Combine(served, "image"))
             File.WriteAllBytes(Path.Combine(served, "image", name), bytes)
         Next
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
