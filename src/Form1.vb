@@ -68,21 +68,22 @@ Partial Class Form1
         ' 12 characters makes Insert throw.
         ofilef = Blogu.Insert(Len(Blogu) - 12, ".up")
         ' The log is read as code page 932 (Shift_JIS).
-        Dim cReader As StreamReader = New StreamReader(FN, Encoding.GetEncoding(932))
-        Do While cReader.Peek() > -1
-            buftmp1 = cReader.ReadLine()
-            reg = New Regex("(http://.+?)\x22")
-            mh = reg.Match(buftmp1)
-            Dim i As Integer
-            Do While mh.Success
-                i = InStr(mh.Value, ofilef)
-                flg = Regex.IsMatch(mh.Value, fftyp)
-                If (i <> 0) And Not (flg) Then
-                    CheckedListBox1.Items.Add(Replace(mh.Value, Chr(34), ""), True)
-                End If
-                mh = mh.NextMatch()
+        Using cReader As StreamReader = New StreamReader(FN, Encoding.GetEncoding(932))
+            Do While cReader.Peek() > -1
+                buftmp1 = cReader.ReadLine()
+                reg = New Regex("(http://.+?)\x22")
+                mh = reg.Match(buftmp1)
+                Dim i As Integer
+                Do While mh.Success
+                    i = InStr(mh.Value, ofilef)
+                    flg = Regex.IsMatch(mh.Value, fftyp)
+                    If (i <> 0) And Not (flg) Then
+                        CheckedListBox1.Items.Add(Replace(mh.Value, Chr(34), ""), True)
+                    End If
+                    mh = mh.NextMatch()
+                Loop
             Loop
-        Loop
+        End Using
         If CheckedListBox1.Items.Count <> 0 Then
             DLbtn.Enabled = True
         Else
