@@ -37,7 +37,7 @@ Partial Class Form1
         Dim FN As String
         Dim Blogu As String
         FN = LogFNtext.Text
-        Dim ofilef As String
+        Dim upURL As String
         Dim svfile As String
         svfile = SaveFold.Text
         Blogu = BlogURL.Text
@@ -66,7 +66,7 @@ Partial Class Form1
         ' Puts ".up" 12 characters before the end of the blog URL to form the upload host that
         ' links must contain. For a 20-character URL it goes after the 8th character. A URL under
         ' 12 characters makes Insert throw.
-        ofilef = Blogu.Insert(Len(Blogu) - 12, ".up")
+        upURL = Blogu.Insert(Len(Blogu) - 12, ".up")
         ' The log is read as code page 932 (Shift_JIS).
         Using cReader As StreamReader = New StreamReader(FN, Encoding.GetEncoding(932))
             Do While cReader.Peek() > -1
@@ -75,7 +75,7 @@ Partial Class Form1
                 mh = reg.Match(buftmp1)
                 Dim i As Integer
                 Do While mh.Success
-                    i = InStr(mh.Value, ofilef)
+                    i = InStr(mh.Value, upURL)
                     flg = Regex.IsMatch(mh.Value, fftyp)
                     If (i <> 0) And Not (flg) Then
                         CheckedListBox1.Items.Add(Replace(mh.Value, Chr(34), ""), True)
