@@ -38,8 +38,8 @@ Partial Class Form1
         Dim Blogu As String
         FN = LogFNtext.Text
         Dim upURL As String
-        Dim svfile As String
-        svfile = SaveFold.Text
+        Dim svfold As String
+        svfold = SaveFold.Text
         Blogu = BlogURL.Text
         Dim buftmp1 As String
         Dim flg As Boolean
@@ -53,7 +53,7 @@ Partial Class Form1
             MsgBox("LOGファイルが選択されていません", MsgBoxStyle.Exclamation, "確認してください")
             Exit Sub
         End If
-        If svfile = "" Then
+        If svfold = "" Then
             MsgBox("保存フォルダが選択されていません", MsgBoxStyle.Exclamation, "確認してください")
             Exit Sub
         End If
